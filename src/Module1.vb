@@ -193,14 +193,9 @@ Module Module1
         End Sub
 
         Private Function list(folder As String) As List(Of String)
-            Dim names As New List(Of String)
             Using reader As New StreamReader(request(folder & "/", WebRequestMethods.Ftp.ListDirectory).GetResponse().GetResponseStream())
-                Do While reader.Peek() >= 0
-                    Dim name = reader.ReadLine()
-                    If name <> "" Then names.Add(name)
-                Loop
+                Return reader.ReadToEnd().Split({vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries).ToList()
             End Using
-            Return names
         End Function
 
         Private Function request(remotePath As String, method As String) As FtpWebRequest
