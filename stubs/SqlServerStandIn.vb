@@ -189,9 +189,10 @@ Public Class SqlServerStandIn
             If message(pos) <> &HE7 OrElse BitConverter.ToUInt16(message, pos + 1) = &HFFFF Then
                 Return errorAnswer(8016, 16, "The stand-in takes only NVARCHAR parameters of up to 4000 characters.")
             End If
-            Dim length = BitConverter.ToUInt16(message, pos + 8)
-            Dim value = Encoding.Unicode.GetString(message, pos + 10, If(length = &HFFFF, 0, length))
-            pos += 10 + If(length = &HFFFF, 0, length)
+            ' A length of 0xFFFF is NULL, taken as empty.
+            Dim length = BitConverter.ToUInt16(message, pos + 8) Mod &HFFFF
+            Dim value = Encoding.Unicode.GetString(message, pos + 10, length)
+            pos += 10 + length
             values.Add(value)
             If name <> "" Then parameters(name) = value
         Loop
