@@ -360,7 +360,7 @@ Partial Class main
         Me.tb_op_ftp_port.Name = "tb_op_ftp_port"
         Me.tb_op_ftp_port.Size = New System.Drawing.Size(177, 19)
         Me.tb_op_ftp_port.TabIndex = 1
-        Me.tb_op_ftp_port.Text = "25"
+        Me.tb_op_ftp_port.Text = "21"
         '
         'Label10
         '

@@ -44,6 +44,11 @@ Public Class main
                 If IsNumeric(tb_bu_teikiMin.Text) = False Then
                     Return False
                 End If
+                ' The timer takes the interval in milliseconds as a positive Integer, so 0 or less
+                ' and more than 35,791 minutes are refused.
+                If tb_bu_teikiMin.Text < 1 OrElse Integer.MaxValue \ 60000 < tb_bu_teikiMin.Text Then
+                    Return False
+                End If
             Case rb_bu_sitei.Checked
         End Select
 
@@ -265,8 +270,10 @@ Public Class main
     End Sub
 
     Private Sub bt_op_ftp_test_Click(sender As System.Object, e As System.EventArgs) Handles bt_op_ftp_test.Click
-        Dim modHs_ftp = New Module1.hs_ftp_ins_var(tb_op_ftp_addres.Text, tb_op_ftp_hozonDir.Text, tb_op_ftp_id.Text, tb_op_ftp_pass.Text, CType(tb_op_ftp_port.Text, Integer), cb_op_ftp_pasv.Checked, cb_op_ftp_ano.Checked, 0, True)
-        If modHs_ftp.connect = True Then
+        Dim port As Integer
+        Dim isPort As Boolean = Integer.TryParse(tb_op_ftp_port.Text, port)
+        Dim modHs_ftp = New Module1.hs_ftp_ins_var(tb_op_ftp_addres.Text, tb_op_ftp_hozonDir.Text, tb_op_ftp_id.Text, tb_op_ftp_pass.Text, port, cb_op_ftp_pasv.Checked, cb_op_ftp_ano.Checked, 0, True)
+        If isPort AndAlso modHs_ftp.connect = True Then
             MsgBox("接続成功")
         Else
             MsgBox("接続失敗")

@@ -43,5 +43,13 @@ Public Class FtpTests
             Assert.True(New Module1.hs_ftp_ins_var("127.0.0.1", "", "bu", "secret", ftp.Port, True, False, 0, True).connect())
             Assert.False(New Module1.hs_ftp_ins_var("127.0.0.1", "", "bu", "wrong", ftp.Port, True, False, 0, True).connect())
         End Using
+        ' The port is FTP's 21 by default; a port that is no number is a failure, not an exception.
+        File.Delete("settingData")
+        Using m As New main
+            Assert.Equal("21", m.tb_op_ftp_port.Text)
+            answerDialogs(AddressOf m.Show)
+            m.tb_op_ftp_port.Text = ""
+            Assert.Equal({"warning"}, answerDialogs(AddressOf m.bt_op_ftp_test.PerformClick))
+        End Using
     End Sub
 End Class

@@ -28,9 +28,15 @@ Public Class MainTests
     End Sub
 
     <Fact>
-    Public Sub isBuStartRefusesAMissingFieldAndABadKeepCount()
+    Public Sub isBuStartRefusesAMissingFieldAndABadIntervalOrKeepCount()
         Using server As New StandIn, m = server.filledMain()
             Assert.True(m.isBuStart())
+            ' The timer's interval in milliseconds must be positive and fit in an Integer.
+            m.tb_bu_teikiMin.Text = "0"
+            Assert.False(m.isBuStart())
+            m.tb_bu_teikiMin.Text = "43200"
+            Assert.False(m.isBuStart())
+            m.tb_bu_teikiMin.Text = "60"
             m.tb_db_pass.Text = ""
             Assert.False(m.isBuStart())
             m.rb_db_auth_win.Checked = True
