@@ -233,12 +233,12 @@ Public Class main
         ' Runs at most once per matching hour. The timer ticks every minute, so without the latch
         ' a backup set for hour 3 would run about 60 times between 3:00 and 3:59. The latch
         ' re-arms at the first tick outside that hour.
-        If CType(Hour(Now()), Decimal) = nm_bu_siteiTime.Value And _isHourCheck = True Then
+        If Hour(Now()) = nm_bu_siteiTime.Value And _isHourCheck = True Then
             doBU()
             _isHourCheck = False
         End If
         If _isHourCheck = False Then
-            If CType(Hour(Now()), Decimal) <> nm_bu_siteiTime.Value Then
+            If Hour(Now()) <> nm_bu_siteiTime.Value Then
                 _isHourCheck = True
             End If
         End If
